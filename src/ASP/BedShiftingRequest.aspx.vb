@@ -13,6 +13,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class ns_bedshiftingrequest_aspx
         Inherits Global.NS_BedShiftingRequest
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These Shared fields are filled once per application domain by the first instance and
