@@ -47,7 +47,7 @@ http {
     server {
         listen 127.0.0.1:$PORT;
         root $site;
-        location ~ \.(aspx|axd)\$ {
+        location ~ \.(aspx|ashx|axd)\$ {
             fastcgi_pass 127.0.0.1:$FASTCGI_PORT;
             include /etc/nginx/fastcgi_params;
             fastcgi_param PATH_INFO "";

@@ -52,6 +52,17 @@ Namespace Cylaza.Sysatro.CAS.Domain
         End Function
 
         ''' <summary>
+        ''' The room type and admission category pairs whose "room type / category" text holds the
+        ''' given text, whatever its case, with each room type's ICU flag and occupancy type.
+        ''' </summary>
+        Public Function SearchRoomTypeCategories(ByVal text As String) As DataTable
+            Return Query("select t.rt_code, t.rt_name, t.rt_icu, t.rt_occuptype, c.rc_code, c.rc_name " &
+                         "from room_types t cross join room_categories c " &
+                         "where strpos(lower(t.rt_name || ' / ' || c.rc_name), lower(@text)) > 0 order by t.rt_name, c.rc_name",
+                         Param("text", text))
+        End Function
+
+        ''' <summary>
         ''' Stores a new request, pending in every status; with EditMode "E" changes the request
         ''' SerialNo names, and with CancelMode "C" cancels it. Returns "Success", or the reason it
         ''' could not be stored.
