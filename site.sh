@@ -47,6 +47,7 @@ http {
     server {
         listen 127.0.0.1:$PORT;
         root $site;
+        location ~* ^/(bin|app_data)/|\.config\$ { return 404; }
         location ~ \.(aspx|ashx|axd)\$ {
             fastcgi_pass 127.0.0.1:$FASTCGI_PORT;
             include /etc/nginx/fastcgi_params;
