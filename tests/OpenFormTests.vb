@@ -1,9 +1,17 @@
 Imports System.Net
 Imports System.Net.Http
-Imports System.Text.RegularExpressions
 Imports Xunit
 
 Public Class OpenFormTests
+
+    ''' <summary>The sample's PT0000002 and IP0002 as the page's patient fields show them.</summary>
+    Friend Shared Sub AssertShowsTheSecondAdmission(site As SiteClient)
+        Assert.Matches("^Sara\.Thomas&nbsp;,&nbsp;  <span>Female/ \d+Y( \d+M)?( \d+D)?$", site.TextOf("Div_Patient_Name"))
+        Assert.Equal("Dr. Meera Nair", site.TextOf("Div_Doctor_Name"))
+        Assert.Equal("IP0002", site.TextOf("Div_IP_Number"))
+        Assert.Equal("12/12/2026 02:05:09 PM", site.TextOf("Div_Admission_Date"))
+        Assert.StartsWith(DateTime.Now.ToString("dd/MM/yyyy"), site.TextOf("Div_BedShift_Shift_Date"))
+    End Sub
 
     <Fact>
     Public Sub OpensTheAdmissionFromTheInPatientModule()
@@ -11,11 +19,7 @@ Public Class OpenFormTests
         site.Open(SiteClient.IpQuery("PT0000002", "IP0002", "D002", "Private Room"))
 
         Assert.Equal("PT0000002", site.TextOf("Div_Patient_ID"))
-        Assert.Matches("^Sara\.Thomas&nbsp;,&nbsp;  <span>Female/ \d+Y( \d+M)?( \d+D)?$", site.TextOf("Div_Patient_Name"))
-        Assert.Equal("Dr. Meera Nair", site.TextOf("Div_Doctor_Name"))
-        Assert.Equal("IP0002", site.TextOf("Div_IP_Number"))
-        Assert.Equal("12/12/2026 02:05:09 PM", site.TextOf("Div_Admission_Date"))
-        Assert.StartsWith(DateTime.Now.ToString("dd/MM/yyyy"), site.TextOf("Div_BedShift_Shift_Date"))
+        AssertShowsTheSecondAdmission(site)
         Assert.Equal("Private Room", site.TextOf("Div_BedShift_Room_Type"))
         Assert.Equal("Insurance", site.TextOf("Div_BedShift_Room_Category"))
 

@@ -23,11 +23,7 @@ Public Class PatientEntryTests
         EnterPatient(site, "2")
 
         Assert.Equal("PT0000002", site.Fields("txtPatientId"))
-        Assert.Matches("^Sara\.Thomas&nbsp;,&nbsp;  <span>Female/ \d+Y", site.TextOf("Div_Patient_Name"))
-        Assert.Equal("Dr. Meera Nair", site.TextOf("Div_Doctor_Name"))
-        Assert.Equal("IP0002", site.TextOf("Div_IP_Number"))
-        Assert.Equal("12/12/2026 02:05:09 PM", site.TextOf("Div_Admission_Date"))
-        Assert.StartsWith(DateTime.Now.ToString("dd/MM/yyyy"), site.TextOf("Div_BedShift_Shift_Date"))
+        OpenFormTests.AssertShowsTheSecondAdmission(site)
         Assert.Equal("B201", site.Fields("rptBedList$ctl01$HidBedCode"))
         Assert.Equal("B202", site.Fields("rptBedList$ctl02$HidBedCode"))
     End Sub

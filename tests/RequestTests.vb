@@ -1,4 +1,3 @@
-Imports System.Text.RegularExpressions
 Imports Xunit
 
 Public Class RequestTests
@@ -21,7 +20,7 @@ Public Class RequestTests
     Private Shared Function StoreRequest(remarks As String) As String
         Return SiteClient.Sql("insert into shift_requests (pt_no, ip_no, bd_code, ns_code, rc_code, rt_code, occup_by, req_rt_code, " &
                               "req_rc_code, req_icu, remarks, do_code, user_code, ho_code, req_date) values ('PT0000002', 'IP0002', " &
-                              "'B201', 'NS2', 'RC02', 'RT03', 'P', 'RT01', 'RC03', 'N', '" & remarks & "', 'D002', 'NURSE2', 'H01', now()) returning req_no")
+                              "'B201', 'NS2', 'RC02', 'RT03', 'P', 'RT01', 'RC03', 'N', :'remarks', 'D002', 'NURSE2', 'H01', now()) returning req_no", ("remarks", remarks))
     End Function
 
     ''' <summary>The row prefix (RptItemDetails$ctlNN) of the previous request with this number.</summary>
@@ -122,7 +121,7 @@ Public Class RequestTests
         site.PostBack("btSave")
         Assert.Contains("ShowError('Info','Data Saved Successfully');", site.Html)
         Assert.Equal("Edited", site.Fields(RowOf(site, reqNo) & "$hidRemarks"))
-        Assert.Equal("RT04|RC02|Edited", SiteClient.Sql("select concat_ws('|', req_rt_code, req_rc_code, remarks) from shift_requests where req_no = " & reqNo))
+        Assert.Equal("RT04|RC02|Edited", SiteClient.Sql("select concat_ws('|', req_rt_code, req_rc_code, remarks) from shift_requests where req_no = :'req_no'", ("req_no", reqNo)))
         Assert.Equal("0", Count("remarks = 'To be edited'"))
     End Sub
 

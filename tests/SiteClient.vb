@@ -157,10 +157,20 @@ Public Class SiteClient
         Return If(found.Success, found.Groups(1).Value.Trim(), Nothing)
     End Function
 
-    ''' <summary>Runs SQL on the site's database, as the sample's owner, through psql.</summary>
-    Public Shared Function Sql(command As String) As String
-        Dim start As New ProcessStartInfo("psql", {"-h", "127.0.0.1", "-p", If(Environment.GetEnvironmentVariable("DB_PORT"), "5433"), "-U", "cas", "-d", "cas", "-tAq", "-c", command}) With {.RedirectStandardOutput = True}
+    ''' <summary>
+    ''' Runs SQL on the site's database, as the sample's owner, through psql; each value is a psql
+    ''' variable that the SQL names as :'name'.
+    ''' </summary>
+    Public Shared Function Sql(command As String, ParamArray values() As (Name As String, Value As String)) As String
+        Dim start As New ProcessStartInfo("psql", {"-h", "127.0.0.1", "-p", If(Environment.GetEnvironmentVariable("DB_PORT"), "5433"), "-U", "cas", "-d", "cas", "-tAq"}) With {
+            .RedirectStandardInput = True, .RedirectStandardOutput = True}
+        For Each value In values
+            start.ArgumentList.Add("-v")
+            start.ArgumentList.Add(value.Name & "=" & value.Value)
+        Next
         Using psql As Process = Process.Start(start)
+            psql.StandardInput.WriteLine(command & ";")
+            psql.StandardInput.Close()
             Dim output As String = psql.StandardOutput.ReadToEnd()
             psql.WaitForExit()
             Return output.Trim()
