@@ -24,7 +24,8 @@ Public Class GenFunction
 
     ''' <summary>
     ''' Runs the script in the browser once the page or the update panel has been rendered, after
-    ''' full and partial postbacks alike; the same script is sent once. With onReady the script waits for the document to be ready.
+    ''' full and partial postbacks alike; the same script is sent once. With onReady the script
+    ''' waits for the document to be ready.
     ''' </summary>
     Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal onReady As Boolean)
         If onReady Then
