@@ -32,8 +32,7 @@ Public Module ExtensionsList
                 If a.Checked Then
                     all.Add(c)
                 End If
-            End If
-            If c.HasControls Then
+            ElseIf c.HasControls Then
                 If TypeOf c Is T Then
                     Dim a As T = c
                     If a.Checked Then

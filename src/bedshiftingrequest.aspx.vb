@@ -63,7 +63,7 @@ Partial Public Class NS_BedShiftingRequest
     Protected Sub btSave_Click(sender As Object, e As EventArgs) Handles btSave.Click
         Dim IP_Obj As New Cylaza.Sysatro.CAS.Domain.IPDischargeBLL()
         Dim DisStatus As String = String.Empty
-        DisStatus = IP_Obj.CheckDischarge(Request("IPNo"))
+        DisStatus = IP_Obj.CheckDischarge(Div_IP_Number.InnerText)
 
         If DisStatus <> "" Then
             _genFun.RunScript(Me, "ShowError('Warning','Patient Already Discharged');", False)
@@ -454,6 +454,7 @@ Partial Public Class NS_BedShiftingRequest
             End If
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','" + ex.Message + "')", False)
         End Try
 
     End Sub
@@ -601,7 +602,11 @@ Partial Public Class NS_BedShiftingRequest
         Else
             patId = Request("Pt_No").Trim().ToString()
             ipnum = Request("IpNo").Trim().ToString()
-            doCode = Request("DoCode").Trim().ToString()
+            If Request("DoCode") Is Nothing Then
+                doCode = Div_Doctor_Code.Value
+            Else
+                doCode = Request("DoCode").Trim().ToString()
+            End If
         End If
 
         If ValidatePage() Then

@@ -137,5 +137,13 @@ Public Class RequestTests
         Assert.NotEqual("P", site.Fields(row & "$hidShiftStatus"))
         Assert.DoesNotContain(row & "$imgView", site.Html)
         Assert.Matches("Cancelled\s*</td>", site.Html)
+
+        ' The In-Patient module may open the page without the doctor code.
+        reqNo = StoreRequest("Cancelled without a doctor code")
+        site.Open(SiteClient.IpQuery("PT0000002", "IP0002", "", "Private Room").Replace("&DoCode=", ""))
+        site.ClickImage(RowOf(site, reqNo) & "$imgView")
+        site.Press("btnCancel")
+        Assert.Contains("ShowError('Info','Request Cancelled Successfully');", site.Html)
+        Assert.Equal("Y", SiteClient.Sql("select cancel_stat from shift_requests where req_no = :'req_no'", ("req_no", reqNo)))
     End Sub
 End Class
