@@ -144,18 +144,18 @@ Partial Public Class NS_BedShiftingRequest
                 Case "Y"
 
                     If _AssetStatus = "P" AndAlso _IpStatus = "P" AndAlso _shiftStatus = "P" Then
-                        CType(e.Item.FindControl("imgView"), Control).Visible = True
+                        e.Item.FindControl("imgView").Visible = True
                     Else
-                        CType(e.Item.FindControl("imgView"), Control).Visible = False
+                        e.Item.FindControl("imgView").Visible = False
                     End If
                     e.Item.FindControl("tdAssessment").Visible = True
 
                 Case Else
 
                     If _IpStatus = "P" AndAlso _shiftStatus = "P" Then
-                        CType(e.Item.FindControl("imgView"), Control).Visible = True
+                        e.Item.FindControl("imgView").Visible = True
                     Else
-                        CType(e.Item.FindControl("imgView"), Control).Visible = False
+                        e.Item.FindControl("imgView").Visible = False
                     End If
                     e.Item.FindControl("tdAssessment").Visible = False
             End Select
@@ -382,12 +382,12 @@ Partial Public Class NS_BedShiftingRequest
                 End If
 
             Else
-                patId = Request("Pt_No").Trim().ToString()
-                ipnum = Request("IpNo").Trim().ToString()
+                patId = Request("Pt_No").Trim()
+                ipnum = Request("IpNo").Trim()
                 If Request("DoCode") Is Nothing Then
                     doCode = Div_Doctor_Code.Value
                 Else
-                    doCode = Request("DoCode").Trim().ToString()
+                    doCode = Request("DoCode").Trim()
                 End If
             End If
 
@@ -571,8 +571,8 @@ Partial Public Class NS_BedShiftingRequest
             End If
 
         Else
-            patId = Request("Pt_No").Trim().ToString()
-            ipnum = Request("IpNo").Trim().ToString()
+            patId = Request("Pt_No").Trim()
+            ipnum = Request("IpNo").Trim()
         End If
 
         Dim _DataList As New DataTable
@@ -600,12 +600,12 @@ Partial Public Class NS_BedShiftingRequest
                 doCode = _dtPatDetail.Rows(0)("DO_CODE")
             End If
         Else
-            patId = Request("Pt_No").Trim().ToString()
-            ipnum = Request("IpNo").Trim().ToString()
+            patId = Request("Pt_No").Trim()
+            ipnum = Request("IpNo").Trim()
             If Request("DoCode") Is Nothing Then
                 doCode = Div_Doctor_Code.Value
             Else
-                doCode = Request("DoCode").Trim().ToString()
+                doCode = Request("DoCode").Trim()
             End If
         End If
 
