@@ -87,7 +87,7 @@ Partial Public Class NS_BedShiftingRequest
 
             Case "ViewRow"
 
-                Dim _regNumber As String = CType(e.Item.FindControl("hidreqNo"), HtmlInputHidden).Value
+                Dim _reqNumber As String = CType(e.Item.FindControl("hidreqNo"), HtmlInputHidden).Value
                 Dim _CurrentBDCode As String = CType(e.Item.FindControl("hidBedCode"), HtmlInputHidden).Value
                 Dim _CurrentRtypeCode As String = CType(e.Item.FindControl("hidRTCode"), HtmlInputHidden).Value
                 Dim _CurrentRCatCode As String = CType(e.Item.FindControl("hidRCCode"), HtmlInputHidden).Value
@@ -106,21 +106,21 @@ Partial Public Class NS_BedShiftingRequest
                 Div_BedShift_Room_Category.InnerText = _ReqRcName
                 Div_BedShift_Room_Type.InnerText = _ReqRtName
                 txtremarks.Value = _ReqRemarks
-                hidRequestNo.Value = _regNumber
+                hidRequestNo.Value = _reqNumber
                 hidMode.Value = "E"
                 hidPaCode.Value = _paCode
                 Dim _CurBCode As String
-                Dim _CurNucode As String
-                Dim _Var_CurRTcode As String
+                Dim _CurRCatCode As String
+                Dim _CurRTcode As String
                 Dim _chk As CheckBox
                 For i As Integer = 0 To rptBedList.Items.Count - 1
                     With rptBedList
                         _CurBCode = CType(.Items(i).FindControl("HidBedCode"), HtmlInputHidden).Value
-                        _CurNucode = CType(.Items(i).FindControl("hidCategoryCode"), HtmlInputHidden).Value
-                        _Var_CurRTcode = CType(.Items(i).FindControl("HidRoomTypeCode"), HtmlInputHidden).Value
+                        _CurRCatCode = CType(.Items(i).FindControl("hidCategoryCode"), HtmlInputHidden).Value
+                        _CurRTcode = CType(.Items(i).FindControl("HidRoomTypeCode"), HtmlInputHidden).Value
                         _chk = CType(.Items(i).FindControl("ChkSel"), CheckBox)
 
-                        If _CurBCode.Equals(_CurrentBDCode) AndAlso _CurNucode.Equals(_CurrentRCatCode) AndAlso _Var_CurRTcode.Equals(_CurrentRtypeCode) Then
+                        If _CurBCode.Equals(_CurrentBDCode) AndAlso _CurRCatCode.Equals(_CurrentRCatCode) AndAlso _CurRTcode.Equals(_CurrentRtypeCode) Then
                             _chk.Checked = True
                         Else
                             _chk.Checked = False
